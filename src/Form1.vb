@@ -194,9 +194,10 @@ Public Class Form1
                     'Here's the difference from the core class: I catch all errors
                     PE.LoadDefinition(sDefFile)
                 Catch ex1 As System.Xml.XmlException
-                    ' This keeps only the first line of the exception text. Substring(25) then
-                    ' drops the "System.Xml.XmlException: " prefix, which is 25 characters.
-                    sMsg = ex1.ToString.Substring(0, ex1.ToString.IndexOf(vbCr))
+                    ' This keeps only the first line of the exception text, which ends at CR on
+                    ' Windows and at LF under Mono. Substring(25) then drops the
+                    ' "System.Xml.XmlException: " prefix, which is 25 characters.
+                    sMsg = ex1.ToString.Substring(0, ex1.ToString.IndexOfAny(vbCrLf.ToCharArray))
                     sMsg = vbCrLf & vbCrLf & sMsg.Substring(25)
                     sMsg = "Unable to load definition: " & sDefFile & sMsg
                     MsgBox(sMsg, MsgBoxStyle.Exclamation)

@@ -6,8 +6,9 @@ Public Class FormAbout
     End Sub
 
     Private Sub ButOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButOK.Click
-        ' Hides rather than closes, so the form instance stays alive and can be shown again.
-        Me.Hide()
+        ' Ending the dialog through its result closes it without disposing it, so the form
+        ' instance stays alive and can be shown again, and the owner is enabled again under Mono.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub llHome_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llHome.LinkClicked

@@ -3,8 +3,9 @@ Imports System.Windows.Forms
 Public Class FormResultDetail
 
     Private Sub ButOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButOK.Click
-        ' Hide keeps the form instance alive for reuse. The form is not disposed here.
-        Me.Hide()
+        ' Ending the dialog through its result keeps the form instance alive for reuse and enables
+        ' the owner again under Mono. The form is not disposed here.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub LinkHome_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkHome.LinkClicked
