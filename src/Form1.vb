@@ -292,6 +292,11 @@ Public Class Form1
                     ReDim aLastResult(aResult.Length)
                     LastResultNum = 0
 
+                    ' The grid is unbound from the table while the rows are added and the columns
+                    ' sized: under Mono, a first row added to the bound empty table leaves the grid
+                    ' unable to change its current row, and a column style replaced while its cell
+                    ' is edited leaves the old text on screen.
+                    gridResults.DataMember = ""
                     With ds.Tables("Results")
                         .Clear()
 
@@ -320,6 +325,7 @@ Public Class Form1
                     gridResults.CurrentRowIndex = 0
 
                     myUtils_Datagrid.DataGridApplyAutomaticWidths(gridResults, 5, 400)
+                    gridResults.SetDataBinding(ds, "Results")
 
                 Catch ex As Exception
                     MessageBox.Show("Unable to analyze file: '" & sFileToCheck & "'" & vbCrLf & "File may be locked/in use", "I/O Error!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

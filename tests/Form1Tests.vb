@@ -94,9 +94,12 @@ Public Class Form1Tests
         File.Copy(Directory.GetFiles(ShippedDefs, Name, SearchOption.AllDirectories)(0), Path.Combine(DefDir, Name))
     End Sub
 
+    ' The user presses the mouse on the row's header, then double-clicks.
     Private Shared Sub DoubleClickRow(ByVal F As Form1, ByVal Row As Integer)
-        F.gridResults.CurrentRowIndex = Row
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.gridResults, {EventArgs.Empty})
+        Dim Cell As Rectangle = F.gridResults.GetCellBounds(Row, 0)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(DataGrid).GetMethod("OnMouseDown", Flags).Invoke(F.gridResults, {New MouseEventArgs(MouseButtons.Left, 2, Cell.X - 4, Cell.Y + 2, 0)})
+        GetType(Control).GetMethod("OnDoubleClick", Flags).Invoke(F.gridResults, {EventArgs.Empty})
     End Sub
 
     Private Shared Function FindControl(Of T As Control)(ByVal Parent As Control, ByVal Test As Func(Of T, Boolean)) As T
@@ -200,10 +203,10 @@ Public Class Form1Tests
                     Detail = Dialog
                     Detail.ButOK.PerformClick()
                 End Sub
-        DoubleClickRow(F, 0)
-        Assert.Equal({"Java Archive", "JAR", "application/java-archive", Path.Combine(ShippedDefs, "j", "jar.trid.xml"), "6",
+        DoubleClickRow(F, 1)
+        Assert.Equal({"ZIP compressed archive", "ZIP", "application/zip", Path.Combine(ShippedDefs, "z", "zip.trid.xml"), "20",
                       "Jane Doe", "jane.doe@example-soft.example", "http://example-soft.example",
-                      "https://docs.oracle.com/javase/8/docs/technotes/guides/jar/jar.html", "A ZIP archive holding a manifest."},
+                      "https://en.wikipedia.org/wiki/ZIP_(file_format)", "Generic ZIP archive."},
                      {Detail.LabFileType.Text, Detail.labExt.Text, Detail.labMime.Text, Detail.LinkDefFile.Text, Detail.LabFileScanned.Text,
                       Detail.LabAuthor.Text, Detail.LinkEMail.Text, Detail.LinkHome.Text, Detail.LinkRelURL.Text, Detail.TxtRemark.Text})
         Assert.True(F.Enabled)
