@@ -62,6 +62,7 @@ Public Class PatternEngine
             Def.Patterns.Add(New tPattern With {.Pos = -1, .Bytes = Bytes})
             Def.Points += Bytes.Length
         Next
+        Def.Info.FilePts = Def.Points.ToString
         Defs.Add(Def)
     End Sub
 
@@ -119,7 +120,6 @@ Public Class PatternEngine
         For I As Integer = 0 To Out.Length - 1
             Dim Def As tDefinition = Results(I)
             Out(I) = New tResult With {.Perc = Def.Points * 100.0 / TotalPoints, .FileExt = Def.FileExt, .FileMime = Def.FileMime, .Points = Def.Points, .ExtraInfo = Def.Info}
-            Def.Info.FilePts = Def.Points.ToString
         Next
         Return Out
     End Function
