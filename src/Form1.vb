@@ -86,7 +86,7 @@ Public Class Form1
     End Sub
 
     Public Sub Form1_DragDop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
-        If e.Data.GetDataPresent(DataFormats.FileDrop) = True Then
+        If ButLock = False And e.Data.GetDataPresent(DataFormats.FileDrop) = True Then
             Dim Flst As String()
             Flst = e.Data.GetData(DataFormats.FileDrop)
             ' Only the first dropped file is analyzed.
@@ -162,9 +162,16 @@ Public Class Form1
 
             Dim oSF As FileStream = File.OpenRead(Path.Combine(SerPackagePath, SerPackageName))
             Dim oBF As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            aDefFile = oBF.Deserialize(oSF)
-            oSF.Close()
-            PE.SetDefs(aDefFile)
+            Try
+                aDefFile = oBF.Deserialize(oSF)
+                oSF.Close()
+                PE.SetDefs(aDefFile)
+            Catch ex As Exception
+                ' A cache that can't be read is closed and replaced by a rescan of the folder.
+                oSF.Close()
+                RescanDefs(True)
+                Return
+            End Try
         Else
             ' Definitions are taken from the subfolders named "0" and "a" to "z", in that order,
             ' and then from the top folder itself.
@@ -181,9 +188,11 @@ Public Class Form1
                 End If
             Next
 
-            For Each sDefFile2 As String In Directory.GetFiles(sPath, "*.trid.xml")
-                aDefNamed.Add(sDefFile2)
-            Next
+            If My.Computer.FileSystem.DirectoryExists(sPath) Then
+                For Each sDefFile2 As String In Directory.GetFiles(sPath, "*.trid.xml")
+                    aDefNamed.Add(sDefFile2)
+                Next
+            End If
 
 
             iIndex2 = 0
@@ -226,14 +235,18 @@ Public Class Form1
 
                 ' File.OpenWrite does not truncate, so an older and longer cache would keep its
                 ' trailing bytes after the new data; deleting it first avoids that.
-                If File.Exists(Path.Combine(SerPackagePath, SerPackageName)) Then
-                    File.Delete(Path.Combine(SerPackagePath, SerPackageName))
-                End If
+                Try
+                    If File.Exists(Path.Combine(SerPackagePath, SerPackageName)) Then
+                        File.Delete(Path.Combine(SerPackagePath, SerPackageName))
+                    End If
 
-                Dim oSF As FileStream = File.OpenWrite(Path.Combine(SerPackagePath, SerPackageName))
-                Dim oBF As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                oBF.Serialize(oSF, aDefFile)
-                oSF.Close()
+                    Dim oSF As FileStream = File.OpenWrite(Path.Combine(SerPackagePath, SerPackageName))
+                    Dim oBF As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    oBF.Serialize(oSF, aDefFile)
+                    oSF.Close()
+                Catch ex As Exception
+                    ' A folder that can't be written keeps no cache, and the loaded definitions stay.
+                End Try
             End If
         End If
 

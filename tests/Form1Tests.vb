@@ -132,6 +132,12 @@ Public Class Form1Tests
         F.Show()
         Assert.Equal({"Loading definitions...", "Definitions in memory: 5"}, Texts)
         Assert.DoesNotContain(Shown, Function(S) S.StartsWith("About"))
+
+        ' A cache that can't be read gives way to the definitions folder and is written again.
+        My.Computer.FileSystem.CopyDirectory(ShippedDefs, Path.Combine(ExeDir, "defs"))
+        File.WriteAllText(CacheFile, "not a cache")
+        Assert.Equal("Definitions in memory: 5", Start().LabDef.Text)
+        Assert.Equal(5, CachedDefs().Count)
     End Sub
 
     <Fact> Public Sub J3_CommandLineFileIsAnalyzedAtStart()
@@ -230,6 +236,15 @@ Public Class Form1Tests
         Assert.Equal("Definitions in memory: 2", F.LabDef.Text)
         Assert.Equal(2, CachedDefs().Count)
         Assert.Equal("PNG", Rows(F)(0)("Ext"))
+
+        ' A folder that is gone loads nothing, and Rescan still works after it.
+        F.txtDefPath.Text = Path.Combine(Work, "gone")
+        F.ButRescanDef.PerformClick()
+        Assert.Equal("No definitions founds!", F.LabDef.Text)
+        Assert.False(File.Exists(CacheFile))
+        F.txtDefPath.Text = Work
+        F.ButRescanDef.PerformClick()
+        Assert.Equal("Definitions in memory: 2", F.LabDef.Text)
     End Sub
 
     <Fact> Public Sub J9_ChooseDefinitionsFolderBypassesCache()
