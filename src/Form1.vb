@@ -85,7 +85,7 @@ Public Class Form1
         e.Effect = DragDropEffects.All
     End Sub
 
-    Public Sub Form1_DragDop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
+    Public Sub Form1_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
         If ButLock = False And e.Data.GetDataPresent(DataFormats.FileDrop) = True Then
             Dim Flst As String()
             Flst = e.Data.GetData(DataFormats.FileDrop)

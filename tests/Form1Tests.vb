@@ -195,7 +195,7 @@ Public Class Form1Tests
     <Fact> Public Sub J6_DropAnalyzesFirstFile()
         Dim F As Form1 = StartWith(ShippedDefs)
         Dim Files As String() = {PngFile(), JarFile()}
-        F.Form1_DragDop(F, New DragEventArgs(New DataObject(DataFormats.FileDrop, Files), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+        F.Form1_DragDrop(F, New DragEventArgs(New DataObject(DataFormats.FileDrop, Files), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
         Assert.Equal(Files(0), F.TxtFileAna.Text)
         Assert.Equal("PNG", Rows(F).Cast(Of DataRow).Single()("Ext"))
     End Sub
