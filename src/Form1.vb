@@ -337,7 +337,7 @@ Public Class Form1
 
                     gridResults.CurrentRowIndex = 0
 
-                    myUtils_Datagrid.DataGridApplyAutomaticWidths(gridResults, 5, 400)
+                    myUtils_Datagrid.DataGridApplyAutomaticWidths(gridResults, MaxResults, 400)
                     gridResults.SetDataBinding(ds, "Results")
 
                 Catch ex As Exception
